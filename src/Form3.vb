@@ -69,7 +69,6 @@ Public Class Form3
             .ColumnHeadersHeight = 25
 
             .Columns("id").Visible = False                            ' Tehdään kentästä ID näkymätön.
-            .Columns("id").Width = 0                                  ' Asetetaan sarakkeen leveys.
 
             .Columns("Nimi").Width = 150                              ' Asetetaan sarakkeen leveys.
             .Columns("Nimi").DefaultCellStyle.Padding = New Padding(10, 0, 0, 0) 'vasen margin
@@ -217,6 +216,7 @@ Public Class Form3
             ' Näytetään käyttäjälle vahvistus
             Dim strMessage = If(id = 0, "Tiedot tallennettu!", "Tiedot päivitetty!")
             MsgBox(strMessage, MsgBoxStyle.Information, "Valmis")
+            blnUusi = False
             ListGridViewing()
         Catch ex As Exception
             MsgBox("Virhe tallennuksessa: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
