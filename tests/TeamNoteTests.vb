@@ -12,18 +12,6 @@ Public Class TeamNoteTests
         End Get
     End Property
 
-    ' Käynnistää ohjelman tyhjällä tietokannalla
-    Public Sub New()
-        File.Delete(Path.Combine(Application.StartupPath, "TeamNote.accdb"))
-        Form1.Show()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each lomake As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            lomake.Close()
-        Next
-    End Sub
-
     Private ReadOnly Property Form2 As Form2
         Get
             Return Global.TeamNote.My.MyProject.Forms.Form2
@@ -35,6 +23,18 @@ Public Class TeamNoteTests
             Return Global.TeamNote.My.MyProject.Forms.Form3
         End Get
     End Property
+
+    ' Käynnistää ohjelman tyhjällä tietokannalla
+    Public Sub New()
+        File.Delete(Path.Combine(Application.StartupPath, "TeamNote.accdb"))
+        Form1.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each lomake As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            lomake.Close()
+        Next
+    End Sub
 
     ' Vastaa toiminnon aikana jokaiseen viestiruutuun Kyllä (tai OK) ja palauttaa niiden otsikot
     Private Shared Function Vastaa(toiminto As Action) As List(Of String)
