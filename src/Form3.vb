@@ -32,25 +32,28 @@ Public Class Form3
         ' Hae tiedot tietokannasta ja täytä datagridview
 
         Try
-            Dim dbConnection As IDbConnection = CreateConnection(strConnectCommand)
-            dbConnection.Open()
+            Using dbConnection As IDbConnection = CreateConnection(strConnectCommand)
+                dbConnection.Open()
 
-            Dim dbReader As IDataReader = ExecuteReader(strSQL, dbConnection)
-            While dbReader.Read()
-                Dim dtr As DataRow = dt.NewRow
-                dtr("id") = GetValueOrDefault(Of Long)(dbReader, "id")
-                dtr("Nimi") = GetValueOrDefault(Of String)(dbReader, "nimi")
-                Dim pv = GetValueOrDefault(Of DateTime?)(dbReader, "syntymapvm")
-                ' A missing birthday shows as an empty cell, and the format matches the picker's
-                ' dd.MM.yyyy.
-                dtr("Syntymäpäivä") = If(pv.HasValue, pv.Value.ToString("dd.MM.yyyy"), "")
-                dt.Rows.Add(dtr)
-            End While
-            dbReader.Close()
-            dbConnection.Close()
+                Using dbReader As IDataReader = ExecuteReader(strSQL, dbConnection)
+                    While dbReader.Read()
+                        Dim dtr As DataRow = dt.NewRow
+                        dtr("id") = GetValueOrDefault(Of Long)(dbReader, "id")
+                        dtr("Nimi") = GetValueOrDefault(Of String)(dbReader, "nimi")
+                        Dim pv = GetValueOrDefault(Of DateTime?)(dbReader, "syntymapvm")
+                        ' A missing birthday shows as an empty cell, and the format matches the picker's
+                        ' dd.MM.yyyy.
+                        dtr("Syntymäpäivä") = If(pv.HasValue, pv.Value.ToString("dd.MM.yyyy"), "")
+                        dt.Rows.Add(dtr)
+                    End While
+                    dbReader.Close()
+                End Using
+                dbConnection.Close()
+            End Using
         Catch ex As Exception
             Dim strViesti As String = ex.Message
             MessageBox.Show("Virhe tietokantayhteyden muodostamisessa: " & strViesti, "Virhe", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.ResumeLayout()
             Exit Sub
         End Try
 

@@ -113,6 +113,7 @@ Module Kirjasto
             command.ExecuteNonQuery()
         Catch ex As Exception
             Dim methodname As String = System.Reflection.MethodBase.GetCurrentMethod().Name
+            Throw
         End Try
     End Sub
 
@@ -156,29 +157,33 @@ Module Kirjasto
         Try
             ' Each call opens its own connection from the shared strConnectCommand, so consecutive
             ' calls share no transaction.
-            Dim Connection As IDbConnection = CreateConnection(strConnectCommand)
-            Connection.Open()
-            Dim cmd As IDbCommand = Connection.CreateCommand()
-            cmd.CommandText = sSQL
-            cmd.ExecuteNonQuery()
-            Connection.Close()
+            Using Connection As IDbConnection = CreateConnection(strConnectCommand)
+                Connection.Open()
+                Dim cmd As IDbCommand = Connection.CreateCommand()
+                cmd.CommandText = sSQL
+                cmd.ExecuteNonQuery()
+                Connection.Close()
+            End Using
         Catch ex As Exception
             If NoLogWriting = False Then
                 Dim methodname As String = System.Reflection.MethodBase.GetCurrentMethod().Name
             End If
+            Throw
         End Try
     End Sub
 
     Public Sub UpdateWithSQLandConnection(ByVal sSQL As String, ByVal strConnection As String)
 
         Try
-            Dim Connection As IDbConnection = CreateConnection(strConnection)
-            Connection.Open()
-            Dim cmd As IDbCommand = Connection.CreateCommand()
-            cmd.CommandText = sSQL
-            cmd.ExecuteNonQuery()
-            Connection.Close()
+            Using Connection As IDbConnection = CreateConnection(strConnection)
+                Connection.Open()
+                Dim cmd As IDbCommand = Connection.CreateCommand()
+                cmd.CommandText = sSQL
+                cmd.ExecuteNonQuery()
+                Connection.Close()
+            End Using
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub

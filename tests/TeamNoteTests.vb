@@ -143,4 +143,11 @@ Public Class TeamNoteTests
         Assert.Equal({"Virhe"}, Vastaa(AddressOf Form3.ToolStripButton2.PerformClick))
         Assert.Equal(0, GetRowCount("SELECT COUNT(*) FROM Nimet"))
     End Sub
+
+    <Fact>
+    Public Sub Kirjasto_EpaonnistunutKirjoitusEiOleHiljainen()
+        Assert.ThrowsAny(Of Exception)(Sub() UpdateWithSQL("UPDATE puuttuva SET x = 1"))
+        Assert.ThrowsAny(Of Exception)(Sub() UpdateWithSQLandConnection("UPDATE puuttuva SET x = 1", strConnectCommand))
+        Assert.ThrowsAny(Of Exception)(Sub() UpDataWithSQLserver(New System.Data.SqlClient.SqlConnection(), "UPDATE Nimet SET nimi = nimi"))
+    End Sub
 End Class
