@@ -1,5 +1,5 @@
 Public Class Form3
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'Aloitussijainti
         StartPosition = FormStartPosition.CenterScreen
         ' Luodaan data.
