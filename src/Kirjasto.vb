@@ -51,8 +51,8 @@ Module Kirjasto
     ''' Separators are read once when the module loads. With "." and ":" this gives "dd.MM.yyyy
     ''' HH:mm".
     ''' </summary>
-    Public strDateTimeFormat As String = "dd" & System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator & "MM" & System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator & "yyyy HH" & System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.TimeSeparator & "mm"
-    Public strDateformat As String = "dd" & System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator & "MM" & System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator & "yyyy"
+    Public strDateTimeFormat As String = "dd" & dateSeparator & "MM" & dateSeparator & "yyyy HH" & timeSeparator & "mm"
+    Public strDateformat As String = "dd" & dateSeparator & "MM" & dateSeparator & "yyyy"
 
     Public Function CreateConnection(ByVal strConnectCommand As String) As IDbConnection
         ' Provider= is matched case-sensitively and tested first, so a string holding both keys
@@ -88,7 +88,6 @@ Module Kirjasto
 
     Private Function IsProviderAvailable(providerName As String) As Boolean
         Try
-            Dim key As String = "CLSID\" & providerName
             ' Check under HKEY_CLASSES_ROOT or CLSID
             Using reg As RegistryKey = Registry.ClassesRoot.OpenSubKey(providerName)
                 If reg IsNot Nothing Then Return True
