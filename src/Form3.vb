@@ -51,8 +51,7 @@ Public Class Form3
                 dbConnection.Close()
             End Using
         Catch ex As Exception
-            Dim strViesti As String = ex.Message
-            MessageBox.Show("Virhe tietokantayhteyden muodostamisessa: " & strViesti, "Virhe", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Virhe tietokantayhteyden muodostamisessa: " & ex.Message, "Virhe", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.ResumeLayout()
             Exit Sub
         End Try
@@ -83,7 +82,7 @@ Public Class Form3
 
             ' Fill overrides the width of 150 set above, so Nimi takes whatever space the 100-wide
             ' Syntymäpäivä column leaves.
-            .Columns("Nimi").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill ' Penkota koko gridin leveys.
+            .Columns("Nimi").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill ' Täytetään koko gridin leveys.
 
             ' The count uses the current culture's group separator, so 1234 rows shows as "1,234"
             ' or "1 234".
