@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
 
 Module Kirjasto
-    Public strProgamName, strIniFile As String
+    Public strProgramName, strIniFile As String
     Public blnSqlServerLives As Boolean = False
     Public blnDatabaseCreated As Boolean = False
     Public blnOwnVersion As Boolean = False
@@ -104,7 +104,7 @@ Module Kirjasto
     End Function
 
 
-    Public Sub UpDataWithSQLserver(ByVal connection As DbConnection, ByVal sSQL As String)
+    Public Sub UpdateWithSQLserver(ByVal connection As DbConnection, ByVal sSQL As String)
         Try
             ' The connection must be an open SqlConnection; an OLE DB connection cannot be passed
             ' to SqlCommand.

@@ -148,6 +148,6 @@ Public Class TeamNoteTests
     Public Sub Kirjasto_EpaonnistunutKirjoitusEiOleHiljainen()
         Assert.ThrowsAny(Of Exception)(Sub() UpdateWithSQL("UPDATE puuttuva SET x = 1"))
         Assert.ThrowsAny(Of Exception)(Sub() UpdateWithSQLandConnection("UPDATE puuttuva SET x = 1", strConnectCommand))
-        Assert.ThrowsAny(Of Exception)(Sub() UpDataWithSQLserver(New System.Data.SqlClient.SqlConnection(), "UPDATE Nimet SET nimi = nimi"))
+        Assert.ThrowsAny(Of Exception)(Sub() UpdateWithSQLserver(New System.Data.SqlClient.SqlConnection(), "UPDATE Nimet SET nimi = nimi"))
     End Sub
 End Class
