@@ -173,17 +173,13 @@ Module Kirjasto
 
     Public Sub UpdateWithSQLandConnection(ByVal sSQL As String, ByVal strConnection As String)
 
-        Try
-            Using Connection As IDbConnection = CreateConnection(strConnection)
-                Connection.Open()
-                Dim cmd As IDbCommand = Connection.CreateCommand()
-                cmd.CommandText = sSQL
-                cmd.ExecuteNonQuery()
-                Connection.Close()
-            End Using
-        Catch ex As Exception
-            Throw
-        End Try
+        Using Connection As IDbConnection = CreateConnection(strConnection)
+            Connection.Open()
+            Dim cmd As IDbCommand = Connection.CreateCommand()
+            cmd.CommandText = sSQL
+            cmd.ExecuteNonQuery()
+            Connection.Close()
+        End Using
 
     End Sub
 
